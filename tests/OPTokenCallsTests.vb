@@ -22,6 +22,7 @@ Public Class OPTokenCallsTests
             Assert.Matches("Method : Page_Load .*QMSTokenGenerateType.*/OPTokenCalls.aspx", File.ReadAllText(strSite & "/ErrorLog.txt"))
         Finally
             prcStart.Kill(True)
+            Directory.Delete(strSite, True)
         End Try
     End Sub
 
