@@ -24,7 +24,7 @@ Public Class TV_OPTokenCalls
             Catch ex As Exception
                 ' A failure is logged and swallowed, leaving the hidden field empty while the page
                 ' still renders.
-                Dim genFunErr As New GenFunction : genFunErr.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+                _genFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
             End Try
         End If
     End Sub
